@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 ''' <summary>
 ''' Describes the outcome of the last API call for the debug output.
 ''' </summary>

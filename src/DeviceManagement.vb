@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 ''' <summary>
 ''' Finds the attached HID interfaces through setupapi and registers the form for their arrival
 ''' and removal.

@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 ''' <summary>
 ''' kernel32 declarations for opening, reading, writing and closing the device's handles.
 ''' Handles are kept as Int32, as the callers hold them.

@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 ''' <summary>
 ''' The attached receiver as a HID: its attributes, its capabilities and its reports.
 ''' </summary>

@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 ''' <summary>
 ''' hid.dll declarations: the HID interface GUID, a device's attributes and capabilities, its
 ''' input queue and its feature reports.

@@ -8,7 +8,8 @@
  *   SELDANEX_HID_LOG      file to which each feature and output report (as hex bytes), open,
  *                         close, register and unregister is appended as one line; stderr if unset.
  *   SELDANEX_HID_INPUT    file of input reports, one line of hex bytes a read, taken from the top;
- *                         with none left a read stays pending until it is cancelled.
+ *                         with none left a read stays pending, and takes a line written later
+ *                         (oldest read first, as a device's reports arrive) or is cancelled.
  * Every device reports input 6, output 5 and feature 8 bytes. Handles are small integers.
  */
 #include <errno.h>
@@ -45,7 +46,8 @@ typedef struct {
 
 static const GUID hid_guid = {0x4d1e55b2, 0xf16f, 0x11cf, {0x88, 0xcb, 0x00, 0x11, 0x11, 0x00, 0x00, 0x30}};
 static object objects[MAX_HANDLES];
-static struct { int device; OVERLAPPED *overlapped; } pending[MAX_HANDLES];   /* reads waiting for input */
+static struct { int device; long order; OVERLAPPED *overlapped; uint8_t *buffer; int size; } pending[MAX_HANDLES];
+static long reads;   /* pending holds the reads waiting for input, in the order of their calls */
 static pthread_mutex_t lock = PTHREAD_MUTEX_INITIALIZER;
 static pthread_cond_t changed = PTHREAD_COND_INITIALIZER;
 static char preparsed;
@@ -278,14 +280,30 @@ int CreateFileW(const uint16_t *name, int access, int share, void *security, int
     return h;
 }
 
+static void finish(int i, uintptr_t status)
+{
+    pending[i].device = 0;
+    pending[i].overlapped->internal = status;
+    pending[i].overlapped->internal_high = status ? 0 : (uintptr_t)pending[i].size;
+    signal_event(pending[i].overlapped->event);
+}
+
 static void cancel(int h)
 {
     for (int i = 0; i < MAX_HANDLES; i++)
-        if (pending[i].device == h) {
-            pending[i].device = 0;
-            pending[i].overlapped->internal = STATUS_CANCELLED;
-            signal_event(pending[i].overlapped->event);
-        }
+        if (pending[i].device == h) finish(i, STATUS_CANCELLED);
+}
+
+/* Hands the queued input reports to the waiting reads, oldest first. */
+static void deliver(void)
+{
+    for (;;) {
+        int oldest = -1;
+        for (int i = 0; i < MAX_HANDLES; i++)
+            if (pending[i].device && (oldest < 0 || pending[i].order < pending[oldest].order)) oldest = i;
+        if (oldest < 0 || !next_input(pending[oldest].buffer, pending[oldest].size)) return;
+        finish(oldest, 0);
+    }
 }
 
 int CloseHandle(int h)
@@ -308,24 +326,21 @@ int ReadFile(int h, uint8_t *buffer, int size, int *read, OVERLAPPED *overlapped
     pthread_mutex_lock(&lock);
     object *d = get(h, DEVICE);
     if (d && !is_attached(d->vendor, d->product)) errno = ERROR_DEVICE_NOT_CONNECTED;
-    else if (d && next_input(buffer, size)) {
-        *read = size;
-        if (overlapped) {
-            overlapped->internal = 0;
-            overlapped->internal_high = (uintptr_t)size;
-            signal_event(overlapped->event);
-        }
-        done = 1;
-        errno = 0;
-    } else if (d) {
-        for (int i = 0; overlapped && i < MAX_HANDLES; i++)
+    else if (d && overlapped) {
+        for (int i = 0; i < MAX_HANDLES; i++)
             if (!pending[i].device) {
                 overlapped->internal = STATUS_PENDING;
                 pending[i].device = h;
+                pending[i].order = ++reads;
                 pending[i].overlapped = overlapped;
+                pending[i].buffer = buffer;
+                pending[i].size = size;
                 break;
             }
-        errno = ERROR_IO_PENDING;
+        deliver();
+        done = overlapped->internal == 0;
+        if (done) *read = size;
+        errno = done ? 0 : ERROR_IO_PENDING;
     }
     pthread_mutex_unlock(&lock);
     return done;
@@ -362,21 +377,29 @@ int CreateEventW(void *security, int manual_reset, int initial_state, const uint
     return h;
 }
 
+static long long now_ms(void)
+{
+    struct timespec t;
+    clock_gettime(CLOCK_REALTIME, &t);
+    return t.tv_sec * 1000LL + t.tv_nsec / 1000000;
+}
+
 int WaitForSingleObject(int h, int milliseconds)
 {
-    struct timespec until;
+    long long until = now_ms() + milliseconds;
     int result = WAIT_TIMEOUT;
-    clock_gettime(CLOCK_REALTIME, &until);
-    until.tv_sec += milliseconds / 1000;
-    until.tv_nsec += (milliseconds % 1000) * 1000000L;
-    if (until.tv_nsec >= 1000000000L) { until.tv_sec++; until.tv_nsec -= 1000000000L; }
     pthread_mutex_lock(&lock);
     for (;;) {
         object *e = get(h, EVENT);
         if (!e) { result = -1; break; }
+        deliver();
         if (e->signaled) { result = 0; break; }
-        if (milliseconds == -1) pthread_cond_wait(&changed, &lock);
-        else if (pthread_cond_timedwait(&changed, &lock, &until) == ETIMEDOUT) break;
+        long long left = until - now_ms();
+        if (milliseconds != -1 && left <= 0) break;
+        /* looks for new input every 10 ms */
+        long long step = now_ms() + (milliseconds == -1 || left > 10 ? 10 : left);
+        struct timespec t = { step / 1000, (step % 1000) * 1000000L };
+        pthread_cond_timedwait(&changed, &lock, &t);
     }
     pthread_mutex_unlock(&lock);
     return result;
