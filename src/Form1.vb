@@ -590,18 +590,13 @@ Public Class Form1
             Debug.WriteLine(" ButtonCode3: " & Hex(ButtonCode3))
             Debug.WriteLine(" ButtonCode4: " & Hex(ButtonCode4))
 
-            ' Combine graphic MAC/PC-PPT shift by 4
+            ' ProfileArray rows 4 to 7 hold the VP4450's profiles, whichever list they come from.
         ElseIf (myItem = "Presentation MAC-Keynote") Then
 
             If PB2select = Bjade Then
                 comboBox1.SelectedIndex = 1
                 ComboBox2.SelectedIndex = 0
-                ' ProfileCode follows the item's position in ComboBox5, and that list differs
-                ' per remote. With the five-entry list from PictureBox3_Click, "Presentation
-                ' MAC-Keynote" is index 2, so Bjade gives 2 + 4 = 6. With the seven-entry list
-                ' from Button2_Click_1, which also sets Bjade, it is index 1, giving 5.
-                ' ProfileArray needs a row for every value that can be reached.
-                ProfileCode = myIndex + 4
+                ProfileCode = 6
             Else
                 comboBox1.SelectedIndex = 0
                 ComboBox2.SelectedIndex = 1
@@ -627,12 +622,12 @@ Public Class Form1
             Debug.WriteLine(" ButtonCode3: " & Hex(ButtonCode3))
             Debug.WriteLine(" ButtonCode4: " & Hex(ButtonCode4))
 
-        ElseIf (myItem = "Presentation MAC-PPT") Then  'Combine graphic MAC/PC-PPT shift by 4
+        ElseIf (myItem = "Presentation MAC-PPT") Then
 
             If PB2select = Bjade Then
                 comboBox1.SelectedIndex = 1
                 ComboBox2.SelectedIndex = 0
-                ProfileCode = myIndex + 4
+                ProfileCode = 7
             Else
                 comboBox1.SelectedIndex = 0
                 ComboBox2.SelectedIndex = 1
@@ -686,9 +681,7 @@ Public Class Form1
 
         ElseIf (myItem = "Presentation PC-US") Then
 
-            ' Example: "Presentation PC-US" is index 0 in the five-entry list, so ProfileCode
-            ' is 4. In the seven-entry list it is index 5, so ProfileCode is 9.
-            ProfileCode = myIndex + 4
+            ProfileCode = 4
             comboBox1.SelectedIndex = 1
             ComboBox2.SelectedIndex = 0
             ComboBox3.SelectedIndex = 10
@@ -710,7 +703,7 @@ Public Class Form1
 
         ElseIf (myItem = "Presentation PC-EURO") Then
 
-            ProfileCode = myIndex + 4
+            ProfileCode = 5
             comboBox1.SelectedIndex = 1
             ComboBox2.SelectedIndex = 0
             ComboBox3.SelectedIndex = 10
@@ -1032,8 +1025,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Toggles between the two remotes. From Bjade it switches to Jade with MediaCenter in the
-    ''' list; otherwise it switches to Bjade with the PC-US and PC-EURO profiles. Replacing
-    ''' ComboBox5's items changes which ProfileCode each name maps to.
+    ''' list; otherwise it switches to Bjade with the PC-US and PC-EURO profiles.
     ''' </summary>
     Public Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         Dim cc2, cc4 As String
@@ -1107,8 +1099,7 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Selects the Bjade view and loads all seven profile names. ProfileCode for each name then
-    ''' follows this seven-entry order.
+    ''' Selects the Bjade view and loads all seven profile names.
     ''' </summary>
     Public Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim cc As String

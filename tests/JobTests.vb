@@ -124,6 +124,17 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub Job05_EachProfileOfTheSevenProfileListReachesItsOwnRow()
+        OnUi(Sub() frmMy.Button2.PerformClick())
+
+        Choose("Presentation PC-US")
+        Assert.Equal({80, 79, 0, 5}, Codes())
+
+        Choose("Presentation MAC-Keynote")
+        Assert.Equal({80, 79, 19, 5}, Codes())
+    End Sub
+
+    <Fact>
     Public Sub Job06_CustomisingAButton()
         ChooseForJade("Presentation PC-PPT")
 
