@@ -550,18 +550,23 @@ Module StartUp
                 ' Each byte adds "0xNN " (5 characters), and these strings are only ever appended
                 ' to here, so they grow across reports. For example, one &H81 report (20), one
                 ' &H82 report (5) and the "0xNN" from an &H84 report (4) total 29, the first total
-                ' past 28.
+                ' past 28. This runs on a thread-pool thread, so the boxes are filled on the
+                ' window's thread through Invoke.
                 If (Len(rfAddress) > 28) Then
-                    frmMy.TextBox1.Text = ""
-                    frmMy.TextBox1.Text = rfAddress
+                    frmMy.Invoke(New MethodInvoker(Sub()
+                                                       frmMy.TextBox1.Text = ""
+                                                       frmMy.TextBox1.Text = rfAddress
+                                                   End Sub))
                 End If
 
 
                 ' One &H83 or &H84 report adds 20 characters, so at least two payload reports (40)
                 ' are needed before the box is filled.
                 If (Len(rfPayload) > 38) Then
-                    frmMy.TextBox16.Text = ""
-                    frmMy.TextBox16.Text = rfPayload
+                    frmMy.Invoke(New MethodInvoker(Sub()
+                                                       frmMy.TextBox16.Text = ""
+                                                       frmMy.TextBox16.Text = rfPayload
+                                                   End Sub))
                 End If
                 Exit Sub
 

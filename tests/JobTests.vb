@@ -189,6 +189,10 @@ Public Class JobTests
     <Fact>
     Public Sub Job09_PollingShowsTheReceiversReports()
         File.WriteAllText(LogFile, "")
+        Dim FilledOffTheWindowsThread As Boolean
+        Dim Note As EventHandler = Sub(box, e) FilledOffTheWindowsThread = FilledOffTheWindowsThread Or frmMy.InvokeRequired
+        AddHandler frmMy.TextBox1.TextChanged, Note
+        AddHandler frmMy.TextBox16.TextChanged, Note
 
         OnUi(Sub() frmMy.CheckBox1.Checked = True)
         WaitFor(Function() LogLines().Contains("feature 02 0C 00 01 80 80 80 80"))
@@ -204,6 +208,7 @@ Public Class JobTests
 
         Assert.Equal("0xA1 0xA2 0xA3 0xA4 0xB2 0xC3", OnUi(Function() frmMy.TextBox1.Text))
         Assert.Equal("0xC1 0xC2 0xC3 0xC4 0xD1 0xD2 0xD3 0xD4 ", OnUi(Function() frmMy.TextBox16.Text))
+        Assert.False(FilledOffTheWindowsThread)
 
         ' A read that gets nothing in time fails, and the receiver stays detected.
         rReport = True
