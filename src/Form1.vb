@@ -179,13 +179,13 @@ Public Class Form1
 
                     Debug.WriteLine("My device attached")
 
-                    ' Read before the flag is set below. The found message is drawn here only
-                    ' when the device was already marked detected.
+                    ' Set before the test below, so the found message is drawn on every matching
+                    ' arrival, a reattach after a removal included.
+                    MyDeviceDetected = True
+
                     If MyDeviceDetected Then
                         DrawFoundMessage()
                     End If
-
-                    MyDeviceDetected = True
 
 
                     ' The collection timer is switched on at arrival; the removal branch does

@@ -175,15 +175,18 @@ Public Class JobTests
         DeviceChange(DeviceManagement.DBT_DEVICEREMOVECOMPLETE, JadePath.Replace("pid_0034", "pid_0035"))
         Assert.True(MyDeviceDetected)
 
-        Plug("")
-        DeviceChange(DeviceManagement.DBT_DEVICEREMOVECOMPLETE, JadePath.ToUpperInvariant())
-        Assert.StartsWith("Device not detected", Status())
-        Assert.False(OnUi(Function() frmMy.Button7.Enabled))
+        ' Plugged back in: the receiver's own arrival, or any other change that starts a search.
+        For Each Arrival In {(DeviceManagement.DBT_DEVICEARRIVAL, JadePath), (7, "")}
+            Plug("")
+            DeviceChange(DeviceManagement.DBT_DEVICEREMOVECOMPLETE, JadePath.ToUpperInvariant())
+            Assert.StartsWith("Device not detected", Status())
+            Assert.False(OnUi(Function() frmMy.Button7.Enabled))
 
-        Plug(JadeAndAnother)
-        DeviceChange(7, "")
-        Assert.StartsWith("Dongle detected", Status())
-        Assert.True(OnUi(Function() frmMy.Button7.Enabled))
+            Plug(JadeAndAnother)
+            DeviceChange(Arrival.Item1, Arrival.Item2)
+            Assert.StartsWith("Dongle detected", Status())
+            Assert.True(OnUi(Function() frmMy.Button7.Enabled))
+        Next
     End Sub
 
     <Fact>
