@@ -783,6 +783,7 @@ Module StartUp
             End If
 
             WriteOutFeatureReport = Nothing
+            WriteFeatureTest = success
 
         Catch ex As Exception
             HandleException(frmMy.Name, ex)
@@ -805,8 +806,8 @@ Module StartUp
         Dim success As Boolean
 
         ' Sends two reports in order: the key codes (byte 3 = 0), then the function codes (byte 3
-        ' = 1). A failed first write returns False before the second is sent. Exceptions in either
-        ' block are dropped without a message, and execution continues.
+        ' = 1). A failed first write returns False before the second is sent. An exception in
+        ' either block is shown and returns False the same way.
         Try
             System.Diagnostics.Debug.WriteLine("***** Start byte1 ****")
             ReDim OutFeatureReportBuffer(MyHID.Capabilities.FeatureReportByteLength - 1)
@@ -837,6 +838,8 @@ Module StartUp
             WriteOutFeatureReport = Nothing
 
         Catch ex As Exception
+            HandleException(frmMy.Name, ex)
+            Return False
         End Try
         ' An empty loop of 10001 passes between the two writes. Its duration depends on the
         ' machine, so it is not a fixed delay.
@@ -873,9 +876,12 @@ Module StartUp
             WriteOutFeatureReport = Nothing
 
         Catch ex As Exception
+            HandleException(frmMy.Name, ex)
+            Return False
         End Try
 
         System.Diagnostics.Debug.WriteLine("*********** End of Byte 2 ************")
+        WriteFeatureHidReport = success
 
     End Function
 

@@ -225,6 +225,9 @@ Public Class JobTests
         File.WriteAllText(LogFile, "")
         Assert.True(OnUi(Function() WriteHidReport()))
         Assert.Equal({"output 01 01 02 04 05"}, LogLines())
+        File.WriteAllText(LogFile, "")
+        Assert.True(OnUi(Function() WriteFeatureHidReport()))
+        Assert.Equal(2, LogLines().Length)
 
         Plug("")
         File.WriteAllText(LogFile, "")
