@@ -2,12 +2,13 @@ Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Single-instance guard, run when the window handle is created. GetProcessesByName
-    ''' includes this process, so an upper bound of 0 means this is the only copy. Otherwise
-    ''' every same-named process with a main window is restored and brought forward, which can
-    ''' include this one. End then stops this process.
+    ''' Single-instance guard, run when the window handle is created, once the base class has
+    ''' raised HandleCreated. GetProcessesByName includes this process, so an upper bound of 0
+    ''' means this is the only copy. Otherwise every same-named process with a main window is
+    ''' restored and brought forward, which can include this one. End then stops this process.
     ''' </summary>
     Protected Overrides Sub OnHandleCreated(ByVal e As System.EventArgs)
+        MyBase.OnHandleCreated(e)
         ' "Do not execute more than a single instance of the application!"
         Dim oProcesses() As Process = Process.GetProcessesByName _
                                 (Process.GetCurrentProcess.ProcessName)

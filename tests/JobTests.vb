@@ -65,6 +65,16 @@ Public Class JobTests
 
     <Fact>
     Public Sub Job02_SecondStartEndsItself()
+        ' The only copy goes on with the form's own handling of its new handle.
+        Dim Created As Boolean
+        OnUi(Sub()
+                 Using Another As New Form1
+                     AddHandler Another.HandleCreated, Sub() Created = True
+                     Dim Handle As IntPtr = Another.Handle
+                 End Using
+             End Sub)
+        Assert.True(Created)
+
         Dim FirstLog As String = Path.GetFullPath("first.log")
         Dim Info As New ProcessStartInfo(Path.GetFullPath("SeldaNex"), "SeldaNex.exe") With {.UseShellExecute = False}
         Info.EnvironmentVariables("SELDANEX_HID_LOG") = FirstLog
