@@ -272,7 +272,7 @@ Public Class Form1
     Public MyCopyRight As Drawing.Image
     ''' <summary>
     ''' Image.FromFile holds its file open until Dispose, hence the disposal of the previous
-    ''' image first. PictureBox3 is then shown and resized to xSize by ySize.
+    ''' image first. PictureBox3 is then shown, resized to xSize by ySize and given the image.
     ''' </summary>
     Public Sub ShowMyPB3Image(ByVal fileToDisplay As String, ByVal xSize As Integer, ByVal ySize As Integer)
         ' Be sure image is unloaded.
@@ -282,6 +282,8 @@ Public Class Form1
         PictureBox3.Visible = True
         ' Resize picture box to fit image.
         Me.PictureBox3.ClientSize = New Size(xSize, ySize)
+        ' Display image in the PictureBox control.
+        PictureBox3.Image = MyPB3Image
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

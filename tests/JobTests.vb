@@ -102,6 +102,7 @@ Public Class JobTests
         OnUi(Sub() frmMy.Button2.PerformClick())
         Assert.Equal(7, Profiles().Length)
         Assert.True(OnUi(Function() frmMy.PictureBox3.Visible))
+        Assert.NotNull(OnUi(Function() frmMy.PictureBox3.Image))
     End Sub
 
     <Fact>
