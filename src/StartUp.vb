@@ -396,6 +396,8 @@ Module StartUp
         MyDraw.drwColor = c
         MyDraw.textFont = fontObject
         MyDraw.DrawText(myGraphic)
+        fontObject.Dispose()
+        myGraphic.Dispose()
 
     End Sub
     Public Sub DrawBox()
@@ -413,6 +415,7 @@ Module StartUp
         MyBox.isFill = True
         MyBox.drwColor = Color.White
         MyBox.DrawRectangle(myGraphic)
+        myGraphic.Dispose()
          
     End Sub
 
