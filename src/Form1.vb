@@ -180,13 +180,10 @@ Public Class Form1
 
                     Debug.WriteLine("My device attached")
 
-                    ' Set before the test below, so the found message is drawn on every matching
-                    ' arrival, a reattach after a removal included.
+                    ' The found message is drawn on every matching arrival, a reattach after a
+                    ' removal included.
                     MyDeviceDetected = True
-
-                    If MyDeviceDetected Then
-                        DrawFoundMessage()
-                    End If
+                    DrawFoundMessage()
 
 
                     ' The collection timer is switched on at arrival; the removal branch does
