@@ -903,10 +903,9 @@ Module StartUp
         ' Use SetupDi API functions in DeviceManagement.
         ' Use other API functions to learn if the device is attached.
 
-        Dim bytes(128) As String
+        Dim DevicePathName(128) As String
         Dim DevicePresent As Boolean
         Dim HIDGuid As New Guid
-        Dim len2 As String
         Dim MemberIndex As Int32
         Dim Result As Int32
         Dim Security As FileIOApiDeclarations.SECURITY_ATTRIBUTES
@@ -945,22 +944,21 @@ Module StartUp
 
             System.Diagnostics.Debug.WriteLine(MyDebugging.ResultOfAPICall("GetHidGuid"))
 
-            len2 = HIDGuid.ToString
-            System.Diagnostics.Debug.WriteLine("  GUID for system HIDs: " & len2)
+            System.Diagnostics.Debug.WriteLine("  GUID for system HIDs: " & HIDGuid.ToString)
 
             ' ***
             ' Using a DeviceManagement class NOT supplied by Microsoft,
             ' get the device path name of an attached device that matches the
             ' GUID and that the application isn't already accessing.
 
-            DevicePresent = MyDeviceManagement.FindDeviceFromGuid(HIDGuid, bytes)
+            DevicePresent = MyDeviceManagement.FindDeviceFromGuid(HIDGuid, DevicePathName)
 
             '***
 
             If (DevicePresent = True) Then
 
-                ' bytes holds 129 path slots, so the loop tries indexes 0 to 128 and stops early
-                ' only on a vendor match.
+                ' DevicePathName holds 129 path slots, so the loop tries indexes 0 to 128 and stops
+                ' early only on a vendor match.
                 MemberIndex = 0
 
                 Do
@@ -969,13 +967,13 @@ Module StartUp
                     ' API function call:
                     ' Open a handle to the device.
 
-                    HIDHandle = FileIOApiDeclarations.CreateFile(bytes(MemberIndex), _
-                        CType(FileIOApiDeclarations.GENERIC_READ Or FileIOApiDeclarations.GENERIC_WRITE, Integer) _
+                    HIDHandle = FileIOApiDeclarations.CreateFile(DevicePathName(MemberIndex), _
+                        FileIOApiDeclarations.GENERIC_READ Or FileIOApiDeclarations.GENERIC_WRITE _
                         , FileIOApiDeclarations.FILE_SHARE_READ Or FileIOApiDeclarations.FILE_SHARE_WRITE, _
                         Security, FileIOApiDeclarations.OPEN_EXISTING, 0, 0)
 
                     System.Diagnostics.Debug.WriteLine(" MemberIndex: " & MemberIndex)
-                    System.Diagnostics.Debug.WriteLine(" pathname: " & bytes(MemberIndex))
+                    System.Diagnostics.Debug.WriteLine(" pathname: " & DevicePathName(MemberIndex))
                     ' ***
                     ' API function call:
                     ' Returns a Ret value indicating whether the routine succeeded.
@@ -1040,19 +1038,19 @@ Module StartUp
                                         System.Diagnostics.Debug.WriteLine("  Jade device detected")
                                         MyDeviceDetected = True
                                         CurrentJadeDetected = Jade
-                                        MyDevicePathName = bytes(MemberIndex)
+                                        MyDevicePathName = DevicePathName(MemberIndex)
 
                                     Case ProductIDArray(1)
                                         System.Diagnostics.Debug.WriteLine("  Baby Jade device detected")
                                         MyDeviceDetected = True
                                         CurrentJadeDetected = Bjade
-                                        MyDevicePathName = bytes(MemberIndex)
+                                        MyDevicePathName = DevicePathName(MemberIndex)
 
                                     Case ProductIDArray(2)
                                         System.Diagnostics.Debug.WriteLine("  Baby Jade device detected")
                                         MyDeviceDetected = True
                                         CurrentJadeDetected = Bjade
-                                        MyDevicePathName = bytes(MemberIndex)
+                                        MyDevicePathName = DevicePathName(MemberIndex)
 
 
                                     Case ProductIDArray(2), _
@@ -1101,7 +1099,7 @@ Module StartUp
                     MemberIndex = MemberIndex + 1
 
                 Loop Until ((MyDeviceDetected = True) Or _
-                    (MemberIndex = UBound(bytes) + 1))
+                    (MemberIndex = UBound(DevicePathName) + 1))
 
             End If
 
@@ -1129,7 +1127,7 @@ Module StartUp
                         ' attributes, is opened without FILE_FLAG_OVERLAPPED.
                         ReadHandle = FileIOApiDeclarations.CreateFile _
                             (MyDevicePathName, _
-                            CType(FileIOApiDeclarations.GENERIC_READ Or FileIOApiDeclarations.GENERIC_WRITE, Integer) _
+                            FileIOApiDeclarations.GENERIC_READ Or FileIOApiDeclarations.GENERIC_WRITE _
                             , FileIOApiDeclarations.FILE_SHARE_READ Or FileIOApiDeclarations.FILE_SHARE_WRITE, _
                             Security, _
                             FileIOApiDeclarations.OPEN_EXISTING, _
