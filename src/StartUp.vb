@@ -204,7 +204,7 @@ Module StartUp
      {0, 0, 0, 0, 0}}
     '****************************************************
     Public Enter_Select_Flag As Integer = 0
-    Public MimimizeFlag As Boolean
+    Public MinimizeFlag As Boolean
 
     Private MyDebugging As New Debugging
     Public MyDeviceManagement As New DeviceManagement
@@ -248,9 +248,9 @@ Module StartUp
 
         ' WindowState converts implicitly: Normal (0) gives False, while Minimized and Maximized
         ' both give True.
-        MimimizeFlag = frmMy.WindowState
+        MinimizeFlag = frmMy.WindowState
 
-        System.Diagnostics.Debug.WriteLine(" MAIN::: " & MimimizeFlag)
+        System.Diagnostics.Debug.WriteLine(" MAIN::: " & MinimizeFlag)
         ' Run blocks until frmMy closes; the form is already visible from Show().
         Application.Run(frmMy)
 
