@@ -1028,14 +1028,9 @@ Public Class Form1
     ''' list; otherwise it switches to Bjade with the PC-US and PC-EURO profiles.
     ''' </summary>
     Public Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
-        Dim cc2, cc4 As String
-
         If PB2select = Bjade Then
-            cc4 = "Jade-topview_c_p27.jpg"
-            ' The Char array converts back to a String for ShowMyImage. A bare file name
-            ' resolves against the current working directory.
-            Dim ascii4() As Char = CType(cc4, Char())
-            ShowMyImage(ascii4, 209, 306)
+            ' A bare file name resolves against the current working directory.
+            ShowMyImage("Jade-topview_c_p27.jpg", 209, 306)
             PictureBox3.Visible = False
             PB2select = Jade
             frmMy.ComboBox5.Items.Clear()
@@ -1052,9 +1047,7 @@ Public Class Form1
             frmMy.ComboBox4.SelectedIndex = 12
 
         Else
-            cc2 = "VP4450-Numbered.jpg"
-            Dim ascii4() As Char = CType(cc2, Char())
-            ShowMyImage(ascii4, 209, 303)
+            ShowMyImage("VP4450-Numbered.jpg", 209, 303)
             PictureBox3.Visible = False
             PB2select = Bjade
             frmMy.ComboBox5.Items.Clear()
@@ -1077,9 +1070,7 @@ Public Class Form1
     ''' </summary>
     Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
 
-        Dim cc2 As String = "VP4450-Numbered.jpg"
-        Dim ascii4() As Char = CType(cc2, Char())
-        ShowMyImage(ascii4, 209, 299)
+        ShowMyImage("VP4450-Numbered.jpg", 209, 299)
         PictureBox3.Visible = False
         PB2select = Bjade
         frmMy.ComboBox5.Items.Clear()
@@ -1102,19 +1093,10 @@ Public Class Form1
     ''' Selects the Bjade view and loads all seven profile names.
     ''' </summary>
     Public Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim cc As String
-        Dim ascii As Char()
-        Dim ccPB3 As String
-        Dim asciiPB3 As Char()
-
         PB2select = Bjade
-        cc = "Jade-topview_c_p26.jpg"
-        ascii = CType(cc, Char())
-        Me.ShowMyImage(ascii, 214, 306)
+        Me.ShowMyImage("Jade-topview_c_p26.jpg", 214, 306)
 
-        ccPB3 = "VP4450.jpg"
-        asciiPB3 = CType(ccPB3, Char())
-        Me.ShowMyPB3Image(asciiPB3, 385, 306)
+        Me.ShowMyPB3Image("VP4450.jpg", 385, 306)
 
         frmMy.ComboBox5.Items.Clear()
         frmMy.ComboBox5.Items.AddRange(New Object() {"Presentation PC-PPT", "Presentation MAC-Keynote", "Presentation MAC-PPT", "MediaCenter", "Custom", "Presentation PC-US", "Presentation PC-EURO"})
