@@ -21,13 +21,12 @@ Public Class Form1
         ' foreground and exit this one.
         For lngIdx As Int32 = 0 To oProcesses.GetUpperBound(0)
             Dim lngTmpHwnd As Int64
-            Dim lngX As Int64
             ' MainWindowHandle is zero for a process without a main window, so the test below
             ' skips it.
-            lngTmpHwnd = CLng(oProcesses(lngIdx).MainWindowHandle.ToInt32())
+            lngTmpHwnd = oProcesses(lngIdx).MainWindowHandle.ToInt32()
             If lngTmpHwnd Then
-                lngX = ApiDeclarations.OpenIcon(lngTmpHwnd)
-                lngX = ApiDeclarations.SetForegroundWindow(lngTmpHwnd)
+                ApiDeclarations.OpenIcon(lngTmpHwnd)
+                ApiDeclarations.SetForegroundWindow(lngTmpHwnd)
             End If
 
         Next
