@@ -579,10 +579,10 @@ Public Class Form1
             ComboBox3.Enabled = True
             ComboBox4.Enabled = True
 
-            ButtonCode1 = CInt(ProfileArray.GetValue(ProfileCode, 1))
-            ButtonCode2 = CInt(ProfileArray.GetValue(ProfileCode, 2))
-            ButtonCode3 = CInt(ProfileArray.GetValue(ProfileCode, 3))
-            ButtonCode4 = CInt(ProfileArray.GetValue(ProfileCode, 4))
+            ButtonCode1 = ProfileArray(ProfileCode, 1)
+            ButtonCode2 = ProfileArray(ProfileCode, 2)
+            ButtonCode3 = ProfileArray(ProfileCode, 3)
+            ButtonCode4 = ProfileArray(ProfileCode, 4)
             Debug.WriteLine(" ProfileCode: " & Hex(ProfileCode))
             Debug.WriteLine(" ButtonCode1: " & Hex(ButtonCode1))
             Debug.WriteLine(" ButtonCode2: " & Hex(ButtonCode2))
@@ -608,10 +608,10 @@ Public Class Form1
             ComboBox2.Enabled = True
             ComboBox3.Enabled = True
             ComboBox4.Enabled = True
-            ButtonCode1 = CInt(ProfileArray.GetValue(ProfileCode, 1))
-            ButtonCode2 = CInt(ProfileArray.GetValue(ProfileCode, 2))
-            ButtonCode3 = CInt(ProfileArray.GetValue(ProfileCode, 3))
-            ButtonCode4 = CInt(ProfileArray.GetValue(ProfileCode, 4))
+            ButtonCode1 = ProfileArray(ProfileCode, 1)
+            ButtonCode2 = ProfileArray(ProfileCode, 2)
+            ButtonCode3 = ProfileArray(ProfileCode, 3)
+            ButtonCode4 = ProfileArray(ProfileCode, 4)
             ' Set after the ComboBox3 assignment. For "StartUp MAC-Keynote" at index 3, that
             ' handler leaves ButtonFunctionCode3 untouched, so &H4 stays.
             ButtonFunctionCode3 = &H4
@@ -639,10 +639,10 @@ Public Class Form1
             ComboBox2.Enabled = True
             ComboBox3.Enabled = True
             ComboBox4.Enabled = True
-            ButtonCode1 = CInt(ProfileArray.GetValue(ProfileCode, 1))
-            ButtonCode2 = CInt(ProfileArray.GetValue(ProfileCode, 2))
-            ButtonCode3 = CInt(ProfileArray.GetValue(ProfileCode, 3))
-            ButtonCode4 = CInt(ProfileArray.GetValue(ProfileCode, 4))
+            ButtonCode1 = ProfileArray(ProfileCode, 1)
+            ButtonCode2 = ProfileArray(ProfileCode, 2)
+            ButtonCode3 = ProfileArray(ProfileCode, 3)
+            ButtonCode4 = ProfileArray(ProfileCode, 4)
             ' Same ordering as the Keynote branch. "StartUp MAC-PPT" at index 4 does not touch
             ' ButtonFunctionCode3, so &H3 stays.
             ButtonFunctionCode3 = &H3
@@ -668,10 +668,10 @@ Public Class Form1
             ComboBox3.Enabled = True
             ComboBox4.Enabled = True
 
-            ButtonCode1 = CInt(ProfileArray.GetValue(ProfileCode, 1))
-            ButtonCode2 = CInt(ProfileArray.GetValue(ProfileCode, 2))
-            ButtonCode3 = CInt(ProfileArray.GetValue(ProfileCode, 3))
-            ButtonCode4 = CInt(ProfileArray.GetValue(ProfileCode, 4))
+            ButtonCode1 = ProfileArray(ProfileCode, 1)
+            ButtonCode2 = ProfileArray(ProfileCode, 2)
+            ButtonCode3 = ProfileArray(ProfileCode, 3)
+            ButtonCode4 = ProfileArray(ProfileCode, 4)
             Debug.WriteLine(" ProfileCode: " & Hex(ProfileCode))
             Debug.WriteLine(" ButtonCode1: " & Hex(ButtonCode1))
             Debug.WriteLine(" ButtonCode2: " & Hex(ButtonCode2))
@@ -690,10 +690,10 @@ Public Class Form1
             ComboBox3.Enabled = True
             ComboBox4.Enabled = True
 
-            ButtonCode1 = CInt(ProfileArray.GetValue(ProfileCode, 1))
-            ButtonCode2 = CInt(ProfileArray.GetValue(ProfileCode, 2))
-            ButtonCode3 = CInt(ProfileArray.GetValue(ProfileCode, 3))
-            ButtonCode4 = CInt(ProfileArray.GetValue(ProfileCode, 4))
+            ButtonCode1 = ProfileArray(ProfileCode, 1)
+            ButtonCode2 = ProfileArray(ProfileCode, 2)
+            ButtonCode3 = ProfileArray(ProfileCode, 3)
+            ButtonCode4 = ProfileArray(ProfileCode, 4)
             Debug.WriteLine(" PC-US ProfileCode: " & Hex(ProfileCode))
             Debug.WriteLine(" ButtonCode1: " & Hex(ButtonCode1))
             Debug.WriteLine(" ButtonCode2: " & Hex(ButtonCode2))
@@ -712,10 +712,10 @@ Public Class Form1
             ComboBox3.Enabled = True
             ComboBox4.Enabled = True
 
-            ButtonCode1 = CInt(ProfileArray.GetValue(ProfileCode, 1))
-            ButtonCode2 = CInt(ProfileArray.GetValue(ProfileCode, 2))
-            ButtonCode3 = CInt(ProfileArray.GetValue(ProfileCode, 3))
-            ButtonCode4 = CInt(ProfileArray.GetValue(ProfileCode, 4))
+            ButtonCode1 = ProfileArray(ProfileCode, 1)
+            ButtonCode2 = ProfileArray(ProfileCode, 2)
+            ButtonCode3 = ProfileArray(ProfileCode, 3)
+            ButtonCode4 = ProfileArray(ProfileCode, 4)
             Debug.WriteLine(" PC-EURO ProfileCode: " & Hex(ProfileCode))
             Debug.WriteLine(" ButtonCode1: " & Hex(ButtonCode1))
             Debug.WriteLine(" ButtonCode2: " & Hex(ButtonCode2))
@@ -730,10 +730,10 @@ Public Class Form1
             ComboBox2.SelectedIndex = 1
             ComboBox3.SelectedIndex = 2
             ComboBox4.SelectedIndex = 3
-            ButtonCode1 = CInt(ProfileArray.GetValue(ProfileCode, 1))
-            ButtonCode2 = CInt(ProfileArray.GetValue(ProfileCode, 2))
-            ButtonCode3 = CInt(ProfileArray.GetValue(ProfileCode, 3))
-            ButtonCode4 = CInt(ProfileArray.GetValue(ProfileCode, 4))
+            ButtonCode1 = ProfileArray(ProfileCode, 1)
+            ButtonCode2 = ProfileArray(ProfileCode, 2)
+            ButtonCode3 = ProfileArray(ProfileCode, 3)
+            ButtonCode4 = ProfileArray(ProfileCode, 4)
             Debug.WriteLine(" Else ProfileCode: " & Hex(ProfileCode))
             Debug.WriteLine(" ButtonCode1: " & Hex(ButtonCode1))
             Debug.WriteLine(" ButtonCode2: " & Hex(ButtonCode2))
