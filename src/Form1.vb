@@ -293,7 +293,6 @@ Public Class Form1
 
         ' First check if a profile is selected
 
-        Dim GUI As New ClassDraw
         ' retval is assigned only here, so the write block below always runs once a profile is
         ' picked.
         retval = 0
@@ -495,25 +494,21 @@ Public Class Form1
     ''' </summary>
     Private Sub comboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox6.SelectedIndexChanged
         ButtonFunctionCode1 = ALTButtonArray(0, ComboBox6.SelectedIndex)
-        Dim myItem As Object = ComboBox6.SelectedItem
 
     End Sub
 
     Private Sub comboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox7.SelectedIndexChanged
         ButtonFunctionCode2 = ALTButtonArray(0, ComboBox7.SelectedIndex)
-        Dim myItem As Object = ComboBox7.SelectedItem
 
     End Sub
 
     Private Sub comboBox8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox8.SelectedIndexChanged
         ButtonFunctionCode3 = ALTButtonArray(0, ComboBox8.SelectedIndex)
-        Dim myItem As Object = ComboBox8.SelectedItem
 
     End Sub
 
     Private Sub comboBox9_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox9.SelectedIndexChanged
         ButtonFunctionCode4 = ALTButtonArray(0, ComboBox9.SelectedIndex)
-        Dim myItem As Object = ComboBox9.SelectedItem
 
     End Sub
 
