@@ -358,18 +358,18 @@ Public Class Form1
             ComboBox6.Visible = False
             ComboBox10.Visible = False
             If myItem = "Menu" Then
-                ' The index written matches the item's own position (Menu is 6), so the
+                ' The index written matches the item's own position (Menu is bMENU), so the
                 ' selection does not move and this handler is not raised again.
-                comboBox1.SelectedIndex = 6
+                comboBox1.SelectedIndex = bMENU
                 ButtonFunctionCode1 = &H80
             ElseIf myItem = "Select" Then
-                comboBox1.SelectedIndex = 7
+                comboBox1.SelectedIndex = bSELECT
                 ButtonFunctionCode1 = &H80
             ElseIf myItem = "Volume Up" Then
-                comboBox1.SelectedIndex = 8
+                comboBox1.SelectedIndex = bVOL_UP
                 ButtonFunctionCode1 = &H80
             ElseIf myItem = "Volume Down" Then
-                comboBox1.SelectedIndex = 9
+                comboBox1.SelectedIndex = bVOL_DOWN
                 ButtonFunctionCode1 = &H80
             End If
         End If
@@ -397,16 +397,16 @@ Public Class Form1
             ComboBox7.Visible = False
             ComboBox11.Visible = False
             If myItem = "Menu" Then
-                ComboBox2.SelectedIndex = 6
+                ComboBox2.SelectedIndex = bMENU
                 ButtonFunctionCode2 = &H80
             ElseIf myItem = "Select" Then
-                ComboBox2.SelectedIndex = 7
+                ComboBox2.SelectedIndex = bSELECT
                 ButtonFunctionCode2 = &H80
             ElseIf myItem = "Volume Up" Then
-                ComboBox2.SelectedIndex = 8
+                ComboBox2.SelectedIndex = bVOL_UP
                 ButtonFunctionCode2 = &H80
             ElseIf myItem = "Volume Down" Then
-                ComboBox2.SelectedIndex = 9
+                ComboBox2.SelectedIndex = bVOL_DOWN
                 ButtonFunctionCode2 = &H80
             End If
         End If
@@ -434,16 +434,16 @@ Public Class Form1
             ComboBox8.Visible = False
             ComboBox12.Visible = False
             If myItem = "Menu" Then
-                ComboBox3.SelectedIndex = 6
+                ComboBox3.SelectedIndex = bMENU
                 ButtonFunctionCode3 = &H80
             ElseIf myItem = "Select" Then
-                ComboBox3.SelectedIndex = 7
+                ComboBox3.SelectedIndex = bSELECT
                 ButtonFunctionCode3 = &H80
             ElseIf myItem = "Volume Up" Then
-                ComboBox3.SelectedIndex = 8
+                ComboBox3.SelectedIndex = bVOL_UP
                 ButtonFunctionCode3 = &H80
             ElseIf myItem = "Volume Down" Then
-                ComboBox3.SelectedIndex = 9
+                ComboBox3.SelectedIndex = bVOL_DOWN
                 ButtonFunctionCode3 = &H80
             End If
         End If
@@ -472,16 +472,16 @@ Public Class Form1
             ComboBox9.Visible = False
             ComboBox13.Visible = False
             If myItem = "Menu" Then
-                ComboBox4.SelectedIndex = 6
+                ComboBox4.SelectedIndex = bMENU
                 ButtonFunctionCode4 = &H80
             ElseIf myItem = "Select" Then
-                ComboBox4.SelectedIndex = 7
+                ComboBox4.SelectedIndex = bSELECT
                 ButtonFunctionCode4 = &H80
             ElseIf myItem = "Volume Up" Then
-                ComboBox4.SelectedIndex = 8
+                ComboBox4.SelectedIndex = bVOL_UP
                 ButtonFunctionCode4 = &H80
             ElseIf myItem = "Volume Down" Then
-                ComboBox4.SelectedIndex = 9
+                ComboBox4.SelectedIndex = bVOL_DOWN
                 ButtonFunctionCode4 = &H80
             End If
         End If
@@ -565,10 +565,10 @@ Public Class Form1
 
         ElseIf (myItem = "Presentation PC-PPT") Then
             ProfileCode = myIndex
-            comboBox1.SelectedIndex = 0
-            ComboBox2.SelectedIndex = 1
-            ComboBox3.SelectedIndex = 2
-            ComboBox4.SelectedIndex = 5
+            comboBox1.SelectedIndex = bRIGHT_ARROW
+            ComboBox2.SelectedIndex = bLEFT_ARROW
+            ComboBox3.SelectedIndex = bSTART_PC
+            ComboBox4.SelectedIndex = bBLANK
             comboBox1.Enabled = True
             ComboBox2.Enabled = True
             ComboBox3.Enabled = True
@@ -588,17 +588,17 @@ Public Class Form1
         ElseIf (myItem = "Presentation MAC-Keynote") Then
 
             If PB2select = Bjade Then
-                comboBox1.SelectedIndex = 1
-                ComboBox2.SelectedIndex = 0
+                comboBox1.SelectedIndex = bLEFT_ARROW
+                ComboBox2.SelectedIndex = bRIGHT_ARROW
                 ProfileCode = 6
             Else
-                comboBox1.SelectedIndex = 0
-                ComboBox2.SelectedIndex = 1
+                comboBox1.SelectedIndex = bRIGHT_ARROW
+                ComboBox2.SelectedIndex = bLEFT_ARROW
                 ProfileCode = myIndex
             End If
 
-            ComboBox3.SelectedIndex = 3
-            ComboBox4.SelectedIndex = 5
+            ComboBox3.SelectedIndex = bSTART_MAC
+            ComboBox4.SelectedIndex = bBLANK
             comboBox1.Enabled = True
             ComboBox2.Enabled = True
             ComboBox3.Enabled = True
@@ -607,7 +607,7 @@ Public Class Form1
             ButtonCode2 = ProfileArray(ProfileCode, 2)
             ButtonCode3 = ProfileArray(ProfileCode, 3)
             ButtonCode4 = ProfileArray(ProfileCode, 4)
-            ' Set after the ComboBox3 assignment. For "StartUp MAC-Keynote" at index 3, that
+            ' Set after the ComboBox3 assignment. For "StartUp MAC-Keynote" at bSTART_MAC, that
             ' handler leaves ButtonFunctionCode3 untouched, so &H4 stays.
             ButtonFunctionCode3 = &H4
             Debug.WriteLine(" ProfileCode: " & Hex(ProfileCode))
@@ -619,17 +619,17 @@ Public Class Form1
         ElseIf (myItem = "Presentation MAC-PPT") Then
 
             If PB2select = Bjade Then
-                comboBox1.SelectedIndex = 1
-                ComboBox2.SelectedIndex = 0
+                comboBox1.SelectedIndex = bLEFT_ARROW
+                ComboBox2.SelectedIndex = bRIGHT_ARROW
                 ProfileCode = 7
             Else
-                comboBox1.SelectedIndex = 0
-                ComboBox2.SelectedIndex = 1
+                comboBox1.SelectedIndex = bRIGHT_ARROW
+                ComboBox2.SelectedIndex = bLEFT_ARROW
                 ProfileCode = myIndex
             End If
 
-            ComboBox3.SelectedIndex = 4
-            ComboBox4.SelectedIndex = 5
+            ComboBox3.SelectedIndex = bSTART_MAC_PPT
+            ComboBox4.SelectedIndex = bBLANK
             comboBox1.Enabled = True
             ComboBox2.Enabled = True
             ComboBox3.Enabled = True
@@ -638,8 +638,8 @@ Public Class Form1
             ButtonCode2 = ProfileArray(ProfileCode, 2)
             ButtonCode3 = ProfileArray(ProfileCode, 3)
             ButtonCode4 = ProfileArray(ProfileCode, 4)
-            ' Same ordering as the Keynote branch. "StartUp MAC-PPT" at index 4 does not touch
-            ' ButtonFunctionCode3, so &H3 stays.
+            ' Same ordering as the Keynote branch. "StartUp MAC-PPT" at bSTART_MAC_PPT does not
+            ' touch ButtonFunctionCode3, so &H3 stays.
             ButtonFunctionCode3 = &H3
             Debug.WriteLine(" ProfileCode: " & Hex(ProfileCode))
             Debug.WriteLine(" ButtonCode1: " & Hex(ButtonCode1))
@@ -651,13 +651,13 @@ Public Class Form1
         ElseIf (myItem = "MediaCenter") Then
 
             ProfileCode = myIndex
-            ' Indices 6 to 9 are Menu, Select, Volume Up and Volume Down. Their handlers set
+            ' bMENU to bVOL_DOWN are Menu, Select, Volume Up and Volume Down. Their handlers set
             ' all four function codes to &H80, and the ProfileArray reads below do not change
             ' them.
-            comboBox1.SelectedIndex = 6
-            ComboBox2.SelectedIndex = 7
-            ComboBox3.SelectedIndex = 8
-            ComboBox4.SelectedIndex = 9
+            comboBox1.SelectedIndex = bMENU
+            ComboBox2.SelectedIndex = bSELECT
+            ComboBox3.SelectedIndex = bVOL_UP
+            ComboBox4.SelectedIndex = bVOL_DOWN
             comboBox1.Enabled = True
             ComboBox2.Enabled = True
             ComboBox3.Enabled = True
@@ -676,10 +676,10 @@ Public Class Form1
         ElseIf (myItem = "Presentation PC-US") Then
 
             ProfileCode = 4
-            comboBox1.SelectedIndex = 1
-            ComboBox2.SelectedIndex = 0
-            ComboBox3.SelectedIndex = 10
-            ComboBox4.SelectedIndex = 5
+            comboBox1.SelectedIndex = bLEFT_ARROW
+            ComboBox2.SelectedIndex = bRIGHT_ARROW
+            ComboBox3.SelectedIndex = bNULL
+            ComboBox4.SelectedIndex = bBLANK
             comboBox1.Enabled = True
             ComboBox2.Enabled = True
             ComboBox3.Enabled = True
@@ -698,10 +698,10 @@ Public Class Form1
         ElseIf (myItem = "Presentation PC-EURO") Then
 
             ProfileCode = 5
-            comboBox1.SelectedIndex = 1
-            ComboBox2.SelectedIndex = 0
-            ComboBox3.SelectedIndex = 10
-            ComboBox4.SelectedIndex = 11
+            comboBox1.SelectedIndex = bLEFT_ARROW
+            ComboBox2.SelectedIndex = bRIGHT_ARROW
+            ComboBox3.SelectedIndex = bNULL
+            ComboBox4.SelectedIndex = bEUROBLANK
             comboBox1.Enabled = True
             ComboBox2.Enabled = True
             ComboBox3.Enabled = True
@@ -721,10 +721,10 @@ Public Class Form1
             ' Any item not named above. The enabled state of the button boxes is left as it
             ' was.
             ProfileCode = myIndex
-            comboBox1.SelectedIndex = 0
-            ComboBox2.SelectedIndex = 1
-            ComboBox3.SelectedIndex = 2
-            ComboBox4.SelectedIndex = 3
+            comboBox1.SelectedIndex = bRIGHT_ARROW
+            ComboBox2.SelectedIndex = bLEFT_ARROW
+            ComboBox3.SelectedIndex = bSTART_PC
+            ComboBox4.SelectedIndex = bSTART_MAC
             ButtonCode1 = ProfileArray(ProfileCode, 1)
             ButtonCode2 = ProfileArray(ProfileCode, 2)
             ButtonCode3 = ProfileArray(ProfileCode, 3)
@@ -1029,16 +1029,16 @@ Public Class Form1
             PB2select = Jade
             frmMy.ComboBox5.Items.Clear()
             frmMy.ComboBox5.Items.AddRange(New Object() {"Presentation PC-PPT", "Presentation MAC-Keynote", "Presentation MAC-PPT", "MediaCenter", "Custom"})
-            ' Setting SelectedItem to "" already selects index 12, the empty entry. The
-            ' SelectedIndex = 12 lines after it change nothing and raise no event.
+            ' Setting SelectedItem to "" already selects bCLEAR, the empty entry. The
+            ' SelectedIndex = bCLEAR lines after it change nothing and raise no event.
             frmMy.comboBox1.SelectedItem = ""
             frmMy.ComboBox2.SelectedItem = ""
             frmMy.ComboBox3.SelectedItem = ""
             frmMy.ComboBox4.SelectedItem = ""
-            frmMy.comboBox1.SelectedIndex = 12
-            frmMy.ComboBox2.SelectedIndex = 12
-            frmMy.ComboBox3.SelectedIndex = 12
-            frmMy.ComboBox4.SelectedIndex = 12
+            frmMy.comboBox1.SelectedIndex = bCLEAR
+            frmMy.ComboBox2.SelectedIndex = bCLEAR
+            frmMy.ComboBox3.SelectedIndex = bCLEAR
+            frmMy.ComboBox4.SelectedIndex = bCLEAR
 
         Else
             ShowMyImage("VP4450-Numbered.jpg", 209, 303)
@@ -1050,10 +1050,10 @@ Public Class Form1
             frmMy.ComboBox2.SelectedItem = ""
             frmMy.ComboBox3.SelectedItem = ""
             frmMy.ComboBox4.SelectedItem = ""
-            frmMy.comboBox1.SelectedIndex = 12
-            frmMy.ComboBox2.SelectedIndex = 12
-            frmMy.ComboBox3.SelectedIndex = 12
-            frmMy.ComboBox4.SelectedIndex = 12
+            frmMy.comboBox1.SelectedIndex = bCLEAR
+            frmMy.ComboBox2.SelectedIndex = bCLEAR
+            frmMy.ComboBox3.SelectedIndex = bCLEAR
+            frmMy.ComboBox4.SelectedIndex = bCLEAR
 
         End If
 
@@ -1073,10 +1073,10 @@ Public Class Form1
         frmMy.ComboBox2.SelectedItem = ""
         frmMy.ComboBox3.SelectedItem = ""
         frmMy.ComboBox4.SelectedItem = ""
-        frmMy.comboBox1.SelectedIndex = 12
-        frmMy.ComboBox2.SelectedIndex = 12
-        frmMy.ComboBox3.SelectedIndex = 12
-        frmMy.ComboBox4.SelectedIndex = 12
+        frmMy.comboBox1.SelectedIndex = bCLEAR
+        frmMy.ComboBox2.SelectedIndex = bCLEAR
+        frmMy.ComboBox3.SelectedIndex = bCLEAR
+        frmMy.ComboBox4.SelectedIndex = bCLEAR
     End Sub
 
     Private Sub RichTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -1094,17 +1094,17 @@ Public Class Form1
 
         frmMy.ComboBox5.Items.Clear()
         frmMy.ComboBox5.Items.AddRange(New Object() {"Presentation PC-PPT", "Presentation MAC-Keynote", "Presentation MAC-PPT", "MediaCenter", "Custom", "Presentation PC-US", "Presentation PC-EURO"})
-        ' Stepping every box through index 5 first means the move to 12 always changes the
-        ' index. Each handler then runs for the empty entry at 12, even if the box already
+        ' Stepping every box through bBLANK first means the move to bCLEAR always changes the
+        ' index. Each handler then runs for the empty entry at bCLEAR, even if the box already
         ' showed it.
-        frmMy.comboBox1.SelectedIndex = 5
-        frmMy.ComboBox2.SelectedIndex = 5
-        frmMy.ComboBox3.SelectedIndex = 5
-        frmMy.ComboBox4.SelectedIndex = 5
-        frmMy.comboBox1.SelectedIndex = 12
-        frmMy.ComboBox2.SelectedIndex = 12
-        frmMy.ComboBox3.SelectedIndex = 12
-        frmMy.ComboBox4.SelectedIndex = 12
+        frmMy.comboBox1.SelectedIndex = bBLANK
+        frmMy.ComboBox2.SelectedIndex = bBLANK
+        frmMy.ComboBox3.SelectedIndex = bBLANK
+        frmMy.ComboBox4.SelectedIndex = bBLANK
+        frmMy.comboBox1.SelectedIndex = bCLEAR
+        frmMy.ComboBox2.SelectedIndex = bCLEAR
+        frmMy.ComboBox3.SelectedIndex = bCLEAR
+        frmMy.ComboBox4.SelectedIndex = bCLEAR
 
     End Sub
 
