@@ -41,7 +41,7 @@ Public Class JobTests
     ReadOnly VP4450Profiles As String() = {"Presentation PC-US", "Presentation PC-EURO", "Presentation MAC-Keynote", "Presentation MAC-PPT", "Custom"}
 
     <Fact>
-    Public Sub Job01_StartShowsWhichReceiverIsAttached()
+    Public Sub StartShowsWhichReceiverIsAttached()
         ' As Main left it: the Jade, listed after another HID.
         Assert.StartsWith("Dongle detected", Status())
         Assert.Equal(Jade, CurrentJadeDetected)
@@ -64,7 +64,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job02_SecondStartEndsItself()
+    Public Sub SecondStartEndsItself()
         ' The only copy goes on with the form's own handling of its new handle.
         Dim Created As Boolean
         OnUi(Sub()
@@ -95,7 +95,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job03_SelectTheRemoteShowsBothRemotesAndAllProfiles()
+    Public Sub SelectTheRemoteShowsBothRemotesAndAllProfiles()
         OnUi(Sub() ClickOn(frmMy.PictureBox3))
         Assert.False(OnUi(Function() frmMy.PictureBox3.Visible))
 
@@ -106,7 +106,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job04_ClickingARemoteListsItsProfiles()
+    Public Sub ClickingARemoteListsItsProfiles()
         OnUi(Sub() frmMy.Button2.PerformClick())
 
         OnUi(Sub() ClickOn(frmMy.PictureBox2))
@@ -119,7 +119,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job05_ChoosingAProfileSetsTheButtonCodes()
+    Public Sub ChoosingAProfileSetsTheButtonCodes()
         ChooseForJade("Presentation PC-PPT")
         Assert.Equal({79, 80, 62, 5}, Codes())
 
@@ -135,7 +135,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job05_EachProfileOfTheSevenProfileListReachesItsOwnRow()
+    Public Sub EachProfileOfTheSevenProfileListReachesItsOwnRow()
         OnUi(Sub() frmMy.Button2.PerformClick())
 
         Choose("Presentation PC-US")
@@ -146,7 +146,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job06_CustomisingAButton()
+    Public Sub CustomisingAButton()
         ChooseForJade("Presentation PC-PPT")
 
         OnUi(Sub() frmMy.comboBox1.SelectedItem = "Custom ===>")
@@ -166,7 +166,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job07_ProgramWritesTheCodesToTheReceiver()
+    Public Sub ProgramWritesTheCodesToTheReceiver()
         ChooseForJade("Presentation PC-PPT")
         File.WriteAllText(LogFile, "")
 
@@ -179,7 +179,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job08_UnplugAndPlugTheReceiver()
+    Public Sub UnplugAndPlugTheReceiver()
         Dim JadePath As String = MyDevicePathName
 
         ' Another device's removal changes nothing.
@@ -201,7 +201,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job09_PollingShowsTheReceiversReports()
+    Public Sub PollingShowsTheReceiversReports()
         File.WriteAllText(LogFile, "")
         Dim FilledOffTheWindowsThread As Boolean
         Dim Note As EventHandler = Sub(box, e) FilledOffTheWindowsThread = FilledOffTheWindowsThread Or frmMy.InvokeRequired
@@ -232,7 +232,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job10_WritingReportsReachesOnlyAnAttachedReceiver()
+    Public Sub WritingReportsReachesOnlyAnAttachedReceiver()
         File.WriteAllText(LogFile, "")
         Assert.True(OnUi(Function() WriteHidReport()))
         Assert.Equal({"output 01 01 02 04 05"}, LogLines())
@@ -248,7 +248,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job11_ClosingReleasesTheReceiver()
+    Public Sub ClosingReleasesTheReceiver()
         File.WriteAllText(LogFile, "")
 
         OnUi(Sub() Shutdown())

@@ -84,14 +84,14 @@ Module Program
 End Module
 
 ''' <summary>
-''' Runs the tests of a class in the order of their names, so that the jobs follow one another as
-''' a user takes them.
+''' Runs the tests of a class in the order they are written, so that the jobs follow one another
+''' as a user takes them.
 ''' </summary>
 Public Class ByName
     Implements ITestCaseOrderer
 
     Public Function OrderTestCases(Of TTestCase As ITestCase)(ByVal testCases As IEnumerable(Of TTestCase)) As IEnumerable(Of TTestCase) Implements ITestCaseOrderer.OrderTestCases
-        Return testCases.OrderBy(Function(t) t.TestMethod.Method.Name)
+        Return testCases.OrderBy(Function(t) t.TestMethod.Method.ToRuntimeMethod().MetadataToken)
     End Function
 
 End Class
