@@ -431,7 +431,6 @@ Module StartUp
         Dim success As Boolean
         Dim ReadInputReport As Hid.InputReport
         Dim InputReportDelegate As ReadInputReportDelegate
-        Dim iResult As IAsyncResult
         ' ReadFail is reset at the start of every read.
         ReadFail = False
 
@@ -456,9 +455,9 @@ Module StartUp
             System.Diagnostics.Debug.WriteLine(" ReadHid MyDev:" & MyDeviceDetected)
             ' The delegate itself is passed as state so the callback can call EndInvoke on it. The
             ' read runs on a thread-pool thread.
-            iResult = InputReportDelegate.BeginInvoke(ReadHandle, HIDHandle, MyDeviceDetected, InputReportBuffer, success, _
-                                              New AsyncCallback(AddressOf GetInputReportData), _
-                                              InputReportDelegate)
+            InputReportDelegate.BeginInvoke(ReadHandle, HIDHandle, MyDeviceDetected, InputReportBuffer, success, _
+                                    New AsyncCallback(AddressOf GetInputReportData), _
+                                    InputReportDelegate)
         Catch ex As Exception
             HandleException(frmMy.Name, ex)
         End Try
